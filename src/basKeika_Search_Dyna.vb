@@ -23,9 +23,8 @@ Module basKeika_Search_Dyna
 
         lngIndex = 0
         If (DynaDataRdr IsNot Nothing AndAlso DynaDataRdr.HasRows) Then
-            While DynaDataRdr.Read
-                ' Dates fill slots 1 to 10 and slot 0 stays empty; an eleventh distinct date
-                ' throws IndexOutOfRangeException.
+            While lngIndex < 10 AndAlso DynaDataRdr.Read
+                ' Dates fill slots 1 to 10 and slot 0 stays empty; later dates are not read.
                 lngIndex += 1
                 strDynaKeikaDay(lngIndex) = Convert_DynaDate(DynaDataRdr("廃止年月日").ToString.Trim)
                 Application.DoEvents()
