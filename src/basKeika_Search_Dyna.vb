@@ -6,7 +6,6 @@ Module basKeika_Search_Dyna
     Function Dyna_Get_KeikaDay() As Integer
         Dim SQL As String
         Dim lngIndex As Integer
-        Dim lngRecordCnt As Integer = 0
         Dim strToday As String
 
         ' yyyyMMdd text compares in date order against the stored 廃止年月日 strings.
